@@ -1,0 +1,3 @@
+Public Class DisplayUser
+
+End Class
