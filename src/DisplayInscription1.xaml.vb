@@ -104,12 +104,13 @@ Partial Public Class DisplayInscription1
             NIVEAU = oqniveau.Text
             SPECIALITE = oqspecialite.Text
             INSCRIT = oqinscrit.SelectedDate.Value
+            IMAGE = opimaged.Source.ToString()
         Catch ex As Exception
 
         End Try
 
-        ' This statement writes INSCRIT but not IMAGE, while Update writes IMAGE but not INSCRIT.
-        Sqls = "UPDATE etudiant SET NOM=@NOM, PRENOM=@PRENOM, NAISSANCE=@NAISSANCE, LIEU=@LIEU, PARCOURS =@PARCOURS, NIVEAU=@NIVEAU, SPECIALITE=@SPECIALITE, INSCRIT=@INSCRIT WHERE ID=@ID;"
+        ' This statement writes both INSCRIT and IMAGE, while Update writes IMAGE but not INSCRIT.
+        Sqls = "UPDATE etudiant SET NOM=@NOM, PRENOM=@PRENOM, NAISSANCE=@NAISSANCE, LIEU=@LIEU, PARCOURS =@PARCOURS, NIVEAU=@NIVEAU, SPECIALITE=@SPECIALITE, INSCRIT=@INSCRIT, IMAGE=@IMAGE WHERE ID=@ID;"
         cmd = New MySqlCommand()
         ' Appending "" turns a Nothing property into an empty string, so every parameter has a
         ' value.
@@ -123,6 +124,7 @@ Partial Public Class DisplayInscription1
         cmd.Parameters.AddWithValue("@NIVEAU", NIVEAU & "")
         cmd.Parameters.AddWithValue("@SPECIALITE", SPECIALITE & "")
         cmd.Parameters.AddWithValue("@INSCRIT", INSCRIT & "")
+        cmd.Parameters.AddWithValue("@IMAGE", IMAGE & "")
         cmd.Parameters.AddWithValue("@ID", ID & "")
         Executer(Sqls)
     End Sub
@@ -303,11 +305,6 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
                     L4.Content = drv.Item(5).ToString() & " - " & drv.Item(6).ToString() & ""
                     L5.Content = drv.Item(7).ToString() & ""
                     L6.Content = drv.Item(8).ToString() & ""
-                    Dim uriSource As Uri
-                    ' Column 9 holds the text that Ajouter or Update took from
-                    ' opimaged.Source.ToString().
-                    uriSource = New Uri("" + drv.Item(9) + "", UriKind.Relative)
-                    opimaged.Source = New BitmapImage(uriSource)
 
                     oqid.Content = drv.Item(0).ToString()
                     oqnom.Text = drv.Item(1).ToString() & ""
@@ -318,6 +315,11 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
                     oqniveau.Text = drv.Item(6).ToString() & ""
                     oqspecialite.Text = drv.Item(7).ToString() & ""
                     oqinscrit.Text = drv.Item(8).ToString() & ""
+                    Dim uriSource As Uri
+                    ' Column 9 holds the text that Ajouter or Modifier took from
+                    ' opimaged.Source.ToString(): an absolute file URI, or empty without a photo.
+                    uriSource = New Uri("" + drv.Item(9) + "", UriKind.RelativeOrAbsolute)
+                    opimaged.Source = New BitmapImage(uriSource)
                 End If
             End If
         Catch ex As Exception
@@ -339,7 +341,7 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
         ' kept.
         If (findimg.ShowDialog() = True) Then
             ' The full file path becomes an absolute file URI. That URI's text is what Ajouter and
-            ' Update store.
+            ' Modifier store.
             Dim opp As Uri = New Uri(findimg.FileName)
             opimaged.Source = New BitmapImage(opp)
         End If
