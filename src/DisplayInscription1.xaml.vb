@@ -15,7 +15,7 @@ Partial Public Class DisplayInscription1
     ''' This one connection is shared by every method. Each opens it and closes it in Finally, and
     ''' none calls another while it is open, since a second Open on an open connection throws.
     ''' </summary>
-    Dim conn As MySqlConnection = New MySqlConnection("Server=localhost;userid=root;password=;Database=unotes")
+    Dim conn As MySqlConnection = New MySqlConnection(ConfigurationManager.ConnectionStrings("unotes").ConnectionString)
     Private Sub Page_Loaded(sender As Object, e As RoutedEventArgs)
         ReloadI()
     End Sub

@@ -14,7 +14,7 @@ Public Class DisplayNote1
     Property ID_ETUDIANT As String
     Property ECUE As String
     Property MOYENNE As String
-    Dim conn As New MySqlConnection("Server=localhost;userid=root;password=;Database=unotes")
+    Dim conn As New MySqlConnection(ConfigurationManager.ConnectionStrings("unotes").ConnectionString)
     Dim decs As Integer
     Dim cmd As MySqlCommand
     Dim adp As MySqlDataAdapter

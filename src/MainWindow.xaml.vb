@@ -2,7 +2,7 @@ Imports System.Windows
 Imports MaterialDesignThemes.Wpf
 Imports MySql.Data.MySqlClient
 Class MainWindow
-    Dim conn As New MySqlConnection("Server=localhost;userid=root;password=;Database=unotes")
+    Dim conn As New MySqlConnection(ConfigurationManager.ConnectionStrings("unotes").ConnectionString)
     Dim ReadOnly PaletteHelper As New PaletteHelper
 
     Property IsDarkTheme As Boolean
