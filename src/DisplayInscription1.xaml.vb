@@ -52,6 +52,8 @@ Partial Public Class DisplayInscription1
         oqinsmodif.Header = "Ajouter un étudiant"
         miseajourbtn.Visibility = Visibility.Hidden
         Vider()
+        ' A new student starts without the photo of the last one shown.
+        opimaged.Source = Nothing
         ajouterbtn.Visibility = Visibility.Visible
         TABinscrit.SelectedItem = oqinsmodif
 
@@ -96,15 +98,14 @@ Partial Public Class DisplayInscription1
             ID = oqid.Content
             NOM = oqnom.Text
             PRENOM = oqprenom.Text
-            ' If a date picker is empty, .Value throws and the remaining assignments are skipped.
-            ' The properties keep their earlier values, and the UPDATE below still runs.
-            NAISSANCE = oqnaissance.SelectedDate.Value
+            ' An empty date picker or photo gives "", so no field keeps an earlier student's value.
+            NAISSANCE = oqnaissance.SelectedDate & ""
             LIEU = oqlieu.Text
             PARCOURS = oqparcours.Text
             NIVEAU = oqniveau.Text
             SPECIALITE = oqspecialite.Text
-            INSCRIT = oqinscrit.SelectedDate.Value
-            IMAGE = opimaged.Source.ToString()
+            INSCRIT = oqinscrit.SelectedDate & ""
+            IMAGE = opimaged.Source?.ToString()
         Catch ex As Exception
 
         End Try
@@ -187,13 +188,13 @@ Partial Public Class DisplayInscription1
             ID = inscrigrid.SelectedIndex
             NOM = oqnom.Text
             PRENOM = oqprenom.Text
-            NAISSANCE = oqnaissance.SelectedDate.Value
+            NAISSANCE = oqnaissance.SelectedDate & ""
             LIEU = oqlieu.Text
             PARCOURS = oqparcours.Text
             NIVEAU = oqniveau.Text
             SPECIALITE = oqspecialite.Text
-            INSCRIT = oqinscrit.SelectedDate.Value
-            IMAGE = opimaged.Source.ToString()
+            INSCRIT = oqinscrit.SelectedDate & ""
+            IMAGE = opimaged.Source?.ToString()
 
         Catch ex As Exception
 
@@ -318,6 +319,8 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
                     Dim uriSource As Uri
                     ' Column 9 holds the text that Ajouter or Modifier took from
                     ' opimaged.Source.ToString(): an absolute file URI, or empty without a photo.
+                    ' Cleared first, so a photo that fails to load leaves none, not the last student's.
+                    opimaged.Source = Nothing
                     uriSource = New Uri("" + drv.Item(9) + "", UriKind.RelativeOrAbsolute)
                     opimaged.Source = New BitmapImage(uriSource)
                 End If
