@@ -109,7 +109,12 @@ Public Class DisplayNote1
         EXAMEN = examentxt.Text
         ECUE = maticb.Text
         MOYENNE = moytxt.Text
-        Call calcMoyenne()
+        Try
+            Call calcMoyenne()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
         ' Read again after calcMoyenne, because the value taken above is the text from before the
         ' recalculation.
         MOYENNE = moytxt.Text
@@ -204,8 +209,13 @@ Public Class DisplayNote1
 
         End Try
 
-        ' Runs outside the Try above, so a non-numeric score stops the insert here.
-        Call calcMoyenne()
+        ' A non-numeric score is shown and stops the insert here.
+        Try
+            Call calcMoyenne()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
         MOYENNE = moytxt.Text
 
         Sqls = " INSERT INTO notes (DEVOIR, EXAMEN,MOYENNE,ID_ETUDIANT,ECUE)" & vbCrLf & vbCrLf & "VALUES(@devoir,@examen,@moyenne, @idetudiant, @ecue)"
