@@ -49,6 +49,8 @@ Class MainWindow
             While dr.Read()
                 count += 1
             End While
+            ' Closes the reader too, before the main window's dialog holds this method open.
+            conn.Close()
             If (count = 1) Then
                 MessageBox.Show("Vous êtes connecté", "SUCCESS", MessageBoxButton.OK, MessageBoxImage.Information)
 
