@@ -65,8 +65,8 @@ Partial Public Class DisplayInscription1
         ' DELETE then targets ID ''.
         ID = oqid.Content
         decs = MessageBox.Show("Vous êtes sur le point de supprimmer l'étudiant" & ID & " . Pouvez-vous confirmer?", "ATTENTON", MessageBoxButton.YesNo, MessageBoxImage.Question)
-        ' 6 is the value of MessageBoxResult.Yes, so only a Yes answer deletes.
-        If decs = 6 Then
+        ' Only a Yes answer deletes.
+        If decs = vbYes Then
             Try
                 Sqls = "DELETE FROM etudiant WHERE ID=@ID"
                 cmd = New MySqlCommand()

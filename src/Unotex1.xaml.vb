@@ -36,7 +36,7 @@ Public Class Unotex1
     Private Sub disconnectbtn_Click(sender As Object, e As RoutedEventArgs) Handles disconnectbtn.Click
         dec = MessageBox.Show("Vous êtes sur le point de vous déconnecter. Pouvez-vous confirmer?", "ATTENTON", MessageBoxButton.YesNo, MessageBoxImage.Question)
 
-        If dec = 6 Then
+        If dec = vbYes Then
 
             Try
 
