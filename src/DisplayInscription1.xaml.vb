@@ -299,30 +299,28 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
                     Dim drv As DataRowView = dr.Item
 
                     az = New Unotex1
-                    L1.Content = drv.Item(1).ToString() & ""
-                    L2.Content = drv.Item(2).ToString() & ""
-                    L3.Content = drv.Item(3).ToString() & ""
+                    L1.Content = drv.Item(1).ToString()
+                    L2.Content = drv.Item(2).ToString()
+                    L3.Content = drv.Item(3).ToString()
                     ' Shows course and level together, for example "Licence - L2".
-                    L4.Content = drv.Item(5).ToString() & " - " & drv.Item(6).ToString() & ""
-                    L5.Content = drv.Item(7).ToString() & ""
-                    L6.Content = drv.Item(8).ToString() & ""
+                    L4.Content = drv.Item(5).ToString() & " - " & drv.Item(6).ToString()
+                    L5.Content = drv.Item(7).ToString()
+                    L6.Content = drv.Item(8).ToString()
 
                     oqid.Content = drv.Item(0).ToString()
-                    oqnom.Text = drv.Item(1).ToString() & ""
-                    oqprenom.Text = drv.Item(2).ToString() & ""
-                    oqnaissance.Text = drv.Item(3).ToString() & ""
-                    oqlieu.Text = drv.Item(4).ToString() & ""
-                    oqparcours.Text = drv.Item(5).ToString() & ""
-                    oqniveau.Text = drv.Item(6).ToString() & ""
-                    oqspecialite.Text = drv.Item(7).ToString() & ""
-                    oqinscrit.Text = drv.Item(8).ToString() & ""
-                    Dim uriSource As Uri
+                    oqnom.Text = drv.Item(1).ToString()
+                    oqprenom.Text = drv.Item(2).ToString()
+                    oqnaissance.Text = drv.Item(3).ToString()
+                    oqlieu.Text = drv.Item(4).ToString()
+                    oqparcours.Text = drv.Item(5).ToString()
+                    oqniveau.Text = drv.Item(6).ToString()
+                    oqspecialite.Text = drv.Item(7).ToString()
+                    oqinscrit.Text = drv.Item(8).ToString()
                     ' Column 9 holds the text that Ajouter or Modifier took from
                     ' opimaged.Source.ToString(): an absolute file URI, or empty without a photo.
                     ' Cleared first, so a photo that fails to load leaves none, not the last student's.
                     opimaged.Source = Nothing
-                    uriSource = New Uri("" + drv.Item(9) + "", UriKind.RelativeOrAbsolute)
-                    opimaged.Source = New BitmapImage(uriSource)
+                    opimaged.Source = New BitmapImage(New Uri("" + drv.Item(9) + "", UriKind.RelativeOrAbsolute))
                 End If
             End If
         Catch ex As Exception
@@ -345,8 +343,7 @@ VALUES(@NOM,@PRENOM, @NAISSANCE, @LIEU, @PARCOURS,@NIVEAU,@SPECIALITE, @INSCRIT,
         If (findimg.ShowDialog() = True) Then
             ' The full file path becomes an absolute file URI. That URI's text is what Ajouter and
             ' Modifier store.
-            Dim opp As Uri = New Uri(findimg.FileName)
-            opimaged.Source = New BitmapImage(opp)
+            opimaged.Source = New BitmapImage(New Uri(findimg.FileName))
         End If
 
     End Sub

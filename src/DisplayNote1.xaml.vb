@@ -84,7 +84,6 @@ Public Class DisplayNote1
     Private Sub opajoutbtn1_Click(sender As Object, e As RoutedEventArgs) Handles opajoutbtn1.Click
         oqnotemodif.Visibility = Visibility.Visible
         oplistnote.Visibility = Visibility.Hidden
-        oplistnote.Visibility = Visibility.Hidden
         oqnotemodif.Header = "Ajouter une note"
         miseajourbtn.Visibility = Visibility.Hidden
         devoirtxt.Text = ""
@@ -163,7 +162,7 @@ Public Class DisplayNote1
             conn.Open()
             cmd = New MySqlCommand(slt, conn)
             cmd.Parameters.AddRange(parametres)
-            Result = (cmd.ExecuteNonQuery())
+            Result = cmd.ExecuteNonQuery()
             ' ExecuteNonQuery returns the affected row count; 0 means no row matched, such as an
             ' unknown ID_NOTE.
             If Result = 0 Then
