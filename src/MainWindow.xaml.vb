@@ -57,9 +57,9 @@ Class MainWindow
 
                 viders()
 
-                Dim aps As New Unotex1()
+                Dim homeWindow As New Unotex1()
                 Me.Close()
-                aps.ShowDialog()
+                homeWindow.ShowDialog()
 
             ElseIf count > 1 Then
                 MessageBox.Show("Identifiant dupliqué veuillez demander à modifier votre identifiant pour qu'il soit unique", "ATTENTION", MessageBoxButton.OK, MessageBoxImage.Information)

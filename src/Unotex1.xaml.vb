@@ -40,9 +40,9 @@ Public Class Unotex1
 
             Try
 
-                Dim aps As New MainWindow()
+                Dim loginWindow As New MainWindow()
                 Me.Close()
-                aps.ShowDialog()
+                loginWindow.ShowDialog()
             Catch ex As Exception
 
             End Try
@@ -52,8 +52,8 @@ Public Class Unotex1
     End Sub
 
     Private Sub etatbtn_Click(sender As Object, e As RoutedEventArgs) Handles etatbtn.Click
-        Dim AP As New Window1
-        AP.ShowDialog()
+        Dim reportWindow As New Window1
+        reportWindow.ShowDialog()
     End Sub
 
     Private Sub minimisebtn_Click(sender As Object, e As RoutedEventArgs) Handles minimisebtn.Click
